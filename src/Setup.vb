@@ -1,40 +1,69 @@
 Public Class Setup
+    Dim strSetupPfad As String
+    Dim strSetup As String
 
-    Private Sub rb_normal_CheckedChanged(sender As Object, e As EventArgs) Handles rb_normal.CheckedChanged
-        ' CheckedChanged also fires when a button is unchecked, so only the newly selected option
-        ' writes the description.
-        If rb_normal.Checked = True Then
-            tb_install.Text = "Vollständige Installation." & vbNewLine &
-            "Installiert die MyPATIENT Datenbank in der nachfolgenden SQL Instanz." & vbNewLine &
-            "Führt die Installation als lokale Anwendung auf dem PC durch." & vbNewLine &
-            "Verortung: C:\Benutzer\USERProfile\AppData\Local\KPPAT" & vbNewLine & vbNewLine &
-            "Klicken Sie im Anschluss auf 'Weiter' um die MyPATIENT Datenbank, sowie die lokale Anwendung zu installieren."
-
-        End If
+    Private Sub KPPAT_Installation_Click(sender As Object, e As EventArgs) Handles KPPAT_Installation.Click
+        KPPAT.Show()
     End Sub
 
-    Private Sub rb_level1_CheckedChanged(sender As Object, e As EventArgs) Handles rb_level1.CheckedChanged
-        If rb_level1.Checked = True Then
-            tb_install.Text = "Setup de laboro." & vbNewLine &
-            "Bauen Sie vorerst......" & vbNewLine & vbNewLine &
-            "Klicken Sie im Anschluss auf 'Weiter'"
-
-        End If
+    Private Sub AccessRuntime_Click(sender As Object, e As EventArgs) Handles AccessRuntime.Click
+        MsgBox("Die Access-Runtime-Umgebung steht kostenlos im Microsoft-Download-Bereich zur Verfügung.")
     End Sub
 
-    Private Sub btn_quit_Click(sender As Object, e As EventArgs) Handles btn_exit.Click
+    Private Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' These texts replace the 5.02 texts set in the designer.
+        KPPAT_Installation.Text = "&WELBEREX Auswahltool Version 7.91"
+        Willkommen.Text = "Willkommen bei der Installation des WELBEREX Auswahltools Version 7.91 (Lokale Installation)"
+        Me.Text = "Setup KPPAT 7.91 (Lokale Installation) - Setupversion 7.91 vom 12.12.2019"
+        ' Runs first on load, before any button handler writes to gLogW.
+        LogDatei_Bereitstellen()
+        strSetupPfad = New IO.FileInfo(Application.ExecutablePath).DirectoryName & "\"
+        System_pruefen()
+        Assistent.Show()
+    End Sub
+
+    Private Sub Abbrechen_Click(sender As Object, e As EventArgs) Handles Abbrechen.Click
+        ' Errors are ignored, so the dialog and Close still run if the log is already closed.
+        On Error Resume Next
+        gLogW.Close()
+        gLogFS.Close()
+        If MsgBox("Installationsprotokoll ansehen?", vbYesNo, "KPPAT Installation") = vbYes Then Shell("notepad.exe " & gLogdatei, AppWinStyle.MaximizedFocus)
         Me.Close()
     End Sub
 
-    Private Sub btn_back_Click(sender As Object, e As EventArgs) Handles btn_back.Click
-        ' This window is hidden, not closed, so the chosen option and its text are still there
-        ' when the user comes back.
-        KPPAT.Show()
-        Me.Hide()
+    Private Sub KPPDB_Click(sender As Object, e As EventArgs) Handles KPPDB.Click
+
+        gLogW.WriteLine(vbNewLine & "[" & Date.Now.ToString & "] KPPAT-Backendinstallation...")
+        SQLAnbindung.Show()
+
     End Sub
 
-    Private Sub btn_next_Click(sender As Object, e As EventArgs) Handles btn_next.Click
-        SQLAnbindung.Show()
-        Me.Hide()
+    Private Sub Deinstallieren_Click(sender As Object, e As EventArgs) Handles Deinstallieren.Click
+        UnInstall.Show()
+    End Sub
+
+    Private Sub NativeClient11_Click(sender As Object, e As EventArgs) Handles NativeClient11.Click
+        gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher...")
+        Dim strBit As String
+
+        ' Only the return value "Wow6432Node\" selects the 64-bit package; any other value selects
+        ' 32-bit.
+        If GetOS() = "Wow6432Node\" Then
+            strBit = "64 Bit"
+            ' Wait is True, so the check below runs only after msiexec exits. strSetupPfad must
+            ' end with a backslash.
+            Shell("Msiexec.exe /i " & Chr(34) & strSetupPfad & "SQLNativeClient11\NC64\sqlncli.msi" & Chr(34), AppWinStyle.NormalFocus, True)
+        Else
+            strBit = "32 Bit"
+            Shell("Msiexec.exe /i " & Chr(34) & strSetupPfad & "SQLNativeClient11\NC32\sqlncli.msi" & Chr(34), AppWinStyle.NormalFocus, True)
+        End If
+        ' The button stays enabled after a failure so the step can be retried.
+        If NativeClient11NichtInstalliert() = True Then
+            NativeClient11.Enabled = True
+            gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher " & strBit & " fehlgeschlagen")
+        Else
+            NativeClient11.Enabled = False
+            gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher " & strBit & " abgeschlossen.")
+        End If
     End Sub
 End Class

@@ -691,14 +691,14 @@ Module WELBEREXFunktionen
     Public Function Server_Vorhanden() As String
         'Prüft, ob SQL-Server vorhanden sind
 
-        Dim MySQLServers As System.Data.Sql.SqlDataSourceEnumerator
+        Dim MySQLServers As SqlDataSourceEnumerator
         Dim dSources As DataTable
         Dim dref As DataRow
         Dim LokalerServer, cpName As String
         Dim cpHost As String
         Dim cpInstance As String
 
-        MySQLServers = System.Data.Sql.SqlDataSourceEnumerator.Instance
+        MySQLServers = SqlDataSourceEnumerator.Instance
         gAlleServer = ""
         Setup.LocalServerVersions.Items.Clear()
         Setup.LocalServers.Items.Clear()
@@ -708,7 +708,7 @@ Module WELBEREXFunktionen
         cpName = My.Computer.Name.ToString()
         SQLAnbindung.Text = "Suche SQL-Server, bitte warten..."
         Application.DoEvents()
-        MySQLServers = System.Data.Sql.SqlDataSourceEnumerator.Instance
+        MySQLServers = SqlDataSourceEnumerator.Instance
         dSources = MySQLServers.GetDataSources
         ' SQLServers haben den cpName als Anfang des Instanznamens. 
         For Each dref In dSources.Rows

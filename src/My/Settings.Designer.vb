@@ -40,6 +40,17 @@ Namespace My
             End Get
         End Property
     End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
+        Friend ReadOnly Property Settings() As Global.SetupKPPAT_Local.My.MySettings
+            Get
+                Return Global.SetupKPPAT_Local.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
 
 Module Rechte
