@@ -68,6 +68,17 @@ Public MustInherit Class SetupTestBase
     End Function
 
     ''' <summary>The log as written so far: Mono lets no other stream of this process open it, cat can.</summary>
+    ''' <summary>Installs the application through the KPPAT form as Setup opens it; returns its folder.</summary>
+    Protected Function InstallApplication(export As String) As String
+        WriteKey("SOFTWARE\Microsoft\Office\16.0\Access\InstallRoot", "Path", Root & "/Office/")
+        If Not Forms.Setup.Visible Then StartSetup()
+        Forms.Setup.KPPAT_Installation.PerformClick()
+        Forms.KPPAT.Installationspfad.Text = Root & "/Programme"
+        Forms.KPPAT.Exportpfad.Text = export
+        Forms.KPPAT.InstallKPPAT.PerformClick()
+        Return Root & "/Programme/KPPATSQL/"
+    End Function
+
     Protected Shared Function Log() As String
         Using p = Process.Start(New ProcessStartInfo("cat", """" & gLogdatei.Replace("\", "/") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()
