@@ -310,6 +310,7 @@ Module WELBEREXFunktionen
                     gLogW.WriteLine("[" & DateTime.Now.ToString() & "] Datenbank " & gSQLDBNAme & " konnte nicht angelegt werden. Fehler: " & Err.Number & " " & Err.Description)
                     If MsgBox("Auf dem ausgewählten Server existiert bereits eine Datenbank mit dem Namen " & gSQLDBNAme & ". Wollen Sie diese Datenbank überschreiben?" & Err.Number & " " & Err.Number & " " & Err.Description, vbOKCancel) = vbOK Then
                         If MsgBox("Alle Daten in der bestehenden Datenbank werden gelöscht!Wollen Sie das wirklich?", vbOKCancel) = vbOK Then
+                            Err.Clear()
                             connection.Execute("RESTORE DATABASE [" & Replace(gSQLDBNAme, "]", "]]") & "] FROM DISK = '" & Replace(pBAKpfad, "'", "''") & "' WITH REPLACE,  Move 'WELBEREX' TO '" & Replace(Datenpfad & gSQLDBNAme, "'", "''") & ".mdf',  Move 'WELBEREX_log' TO '" & Replace(dbLogFilePfad & gSQLDBNAme, "'", "''") & ".ldf'")
                             If Err.Number <> 0 Then
                                 gLogW.WriteLine("[" & DateTime.Now.ToString() & "] Datenbank " & gSQLDBNAme & " konnte nicht angelegt werden. Fehler: " & Err.Number & " " & Err.Description)

@@ -79,6 +79,27 @@ Public MustInherit Class SetupTestBase
         Return Root & "/Programme/KPPATSQL/"
     End Function
 
+    ''' <summary>Opens SQLAnbindung as Setup does, with the Native Client installed and every field filled.</summary>
+    Protected Function OpenDatabaseForm() As SQLAnbindung
+        WriteKey("SOFTWARE\Microsoft\Microsoft SQL Server Native Client 11.0\CurrentVersion", "Version", "11.4.7462.6")
+        If Not Forms.Setup.Visible Then StartSetup()
+        Forms.Setup.KPPDB.PerformClick()
+        Dim d = Forms.SQLAnbindung
+        d.txtUserID.Text = "sa"
+        d.txtPwd.Text = "saPasswort"
+        d.DBName.Text = "KPPDB"
+        d.DBBenutzer.Text = "kppuser"
+        d.DBPasswort.Text = "geheim"
+        d.DBPasswortWiederholung.Text = "geheim"
+        Return d
+    End Function
+
+    Protected ReadOnly Property Master As String
+        Get
+            Return Root & "/SQLSERVER_STANDIN_ROOT/SQLEXPRESS/master.db"
+        End Get
+    End Property
+
     Protected Shared Function Log() As String
         Using p = Process.Start(New ProcessStartInfo("cat", """" & gLogdatei.Replace("\", "/") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()
