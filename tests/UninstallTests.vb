@@ -1,0 +1,73 @@
+Public Class UninstallTests
+    Inherits SetupTestBase
+
+    Private _folder As String
+
+    ''' <summary>Both installs made through their forms, then UnInstall opened from Setup and filled.</summary>
+    Private Function InstallAndOpenUninstall(password As String) As UnInstall
+        _folder = InstallApplication(Root & "/Export")
+        OpenDatabaseForm().InstallDB.PerformClick()
+        Forms.Setup.Deinstallieren.PerformClick()
+        Dim u = Forms.UnInstall
+        u.DBName.Text = "KPPDB"
+        u.DBBenutzer.Text = "kppuser"
+        u.DBPasswort.Text = password
+        u.txtUserID.Text = "sa"
+        u.txtPwd.Text = "saPasswort"
+        Messages.Clear()
+        Return u
+    End Function
+
+    <Test>
+    Public Sub UninstallRemovesEverythingTheInstallsMade()
+        Dim u = InstallAndOpenUninstall("geheim")
+        Dim links = Registry.LocalMachine.OpenSubKey("SOFTWARE\LORDAVEX\KPPATSQL").GetValueNames().Where(Function(n) n.EndsWith("Link")).Select(Function(n) CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\LORDAVEX\KPPATSQL").GetValue(n)).Replace("\", "/")).ToList()
+        u.Suche.PerformClick()
+        Assert.That(u.MeineServer.Items.Cast(Of Object).Select(Function(i) i.ToString()), [Is].EqualTo({Server}))
+        Assert.That(u.MeineServer.Text, [Is].EqualTo(Server))
+        Assert.That(u.UnInstallDB.Enabled)
+        u.UnInstallDB.PerformClick()
+
+        Assert.That(Directory.Exists(_folder), [Is].False)
+        Assert.That(links.Count, [Is].EqualTo(2))
+        Assert.That(links.Any(Function(l) File.Exists(l)), [Is].False)
+        Assert.That(Directory.GetFiles(Root & "/SQLSERVER_STANDIN_ROOT/SQLEXPRESS/DATA"), [Is].Empty)
+        Assert.That(Query(Master, "SELECT (SELECT count(*) FROM databases) || (SELECT count(*) FROM logins WHERE name = 'kppuser')"), [Is].EqualTo("00"))
+        Assert.That(Registry.LocalMachine.OpenSubKey("SOFTWARE\LORDAVEX\KPPATSQL"), [Is].Null)
+        Assert.That(Forms.Setup.Deinstallieren.Enabled, [Is].False)
+        Assert.That(Messages.Last(), Does.Contain("vollständig durchgeführt"))
+    End Sub
+
+    <Test>
+    Public Sub SearchWithAWrongPasswordFindsNoServer()
+        Dim u = InstallAndOpenUninstall("falsch")
+        u.Suche.PerformClick()
+        Assert.That(u.MeineServer.Items, [Is].Empty)
+        Assert.That(u.UnInstallDB.Enabled, [Is].False)
+    End Sub
+
+    <Test>
+    Public Sub SearchChecksTheFieldsInTheirOrder()
+        Dim u = InstallAndOpenUninstall("")
+        u.DBName.Text = ""
+        u.DBBenutzer.Text = ""
+        For Each check In {(u.DBName, "Namen für die Datenbank"), (u.DBBenutzer, "Namen für den SQL-Benutzer"), (u.DBPasswort, "gewünschte Passwort")}
+            u.Suche.PerformClick()
+            Assert.That(Messages.Last(), Does.Contain(check.Item2))
+            check.Item1.Text = "x"
+        Next
+        Assert.That(Query(Master, "SELECT count(*) FROM databases"), [Is].EqualTo(1))
+    End Sub
+
+    <Test>
+    Public Sub UninstallWithoutTheKeyEndsIncomplete()
+        Dim u = InstallAndOpenUninstall("geheim")
+        u.Suche.PerformClick()
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\LORDAVEX\KPPATSQL")
+        u.UnInstallDB.PerformClick()
+        Assert.That(Log(), Does.Contain("Installationspfad in Registry nicht gefunden."))
+        Assert.That(gFehler, [Is].GreaterThan(0))
+        Assert.That(Messages.Last(), Does.Contain("nicht vollständig"))
+        Assert.That(Directory.Exists(_folder))
+    End Sub
+End Class
