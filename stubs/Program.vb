@@ -7,7 +7,10 @@ Imports Microsoft.Win32
 Public Module Program
     Public Function Main(args() As String) As Integer
         If args.Length >= 1 AndAlso args(0) = "instance" Then
-            Dim a = args.Skip(1).Concat({"SQLEXPRESS", "sa", "14.0.1000.169", "1433"}.Skip(args.Length - 1)).ToArray()
+            Dim a = {"SQLEXPRESS", "sa", "14.0.1000.169", "1433"}
+            For n = 1 To Math.Min(args.Length - 1, a.Length)
+                a(n - 1) = args(n)
+            Next
             Dim i = SqlServerInstance.Create(a(0), a(1), a(2), a(3))
             Console.WriteLine(Environment.MachineName & "\" & i.Name & " set up in " & i.Folder)
             Return 0

@@ -11,7 +11,6 @@ Public Class SqlServerException
     Public Sub New(number As Integer, message As String)
         MyBase.New(message)
         SqlNumber = number
-        HResult = &H80040E14
     End Sub
 End Class
 

@@ -66,8 +66,12 @@ Public Class SqlSession
             _instance.Scalar("SELECT name FROM databases WHERE name = @n", "@n", database) IsNot Nothing
     End Function
 
+    Private Function LoginExists(login As String) As Boolean
+        Return _instance.Scalar("SELECT name FROM logins WHERE name = @n", "@n", login) IsNot Nothing
+    End Function
+
     Private Sub RequireLogin(login As String)
-        If _instance.Scalar("SELECT name FROM logins WHERE name = @n", "@n", login) Is Nothing Then
+        If Not LoginExists(login) Then
             Throw New SqlServerException(15007, "'" & login & "' is not a valid login or you do not have permission.")
         End If
     End Sub
@@ -81,7 +85,7 @@ Public Class SqlSession
         m = Regex.Match(sql, "^\s*CREATE\s+LOGIN\s+" & Name & "\s+WITH\s+PASSWORD\s*=\s*" & Text, Opts)
         If m.Success Then
             Dim login = Unquote(m.Groups(1).Value)
-            If _instance.Scalar("SELECT name FROM logins WHERE name = @n", "@n", login) IsNot Nothing Then
+            If LoginExists(login) Then
                 Throw New SqlServerException(15025, "The server principal '" & login & "' already exists.")
             End If
             _instance.Run("INSERT INTO logins VALUES(@n, @p, '', 'master')", "@n", login, "@p", Unquote(m.Groups(2).Value))
@@ -125,7 +129,7 @@ Public Class SqlSession
             If _database.Equals("master", StringComparison.OrdinalIgnoreCase) Then
                 Throw New SqlServerException(15109, "Cannot change the owner of the master, model, tempdb or distribution database.")
             End If
-            If _instance.Scalar("SELECT name FROM logins WHERE name = @n", "@n", login) Is Nothing Then
+            If Not LoginExists(login) Then
                 Throw New SqlServerException(15151, "Cannot find the principal '" & login & "', because it does not exist or you do not have permission.")
             End If
             _instance.Run("UPDATE databases SET owner = @o WHERE name = @n", "@n", _database, "@o", login)

@@ -15,12 +15,7 @@ End Module
 
 Public Class StdRegProv
     Private Shared Function Hive(hDefKey As Integer) As RegistryKey
-        Select Case hDefKey
-            Case &H80000001 : Return Registry.CurrentUser
-            Case &H80000002 : Return Registry.LocalMachine
-            Case &H80000003 : Return Registry.Users
-            Case Else : Return Registry.ClassesRoot
-        End Select
+        Return If(hDefKey = &H80000001, Registry.CurrentUser, Registry.LocalMachine)
     End Function
 
     Public Function CreateKey(hDefKey As Integer, sSubKeyName As String) As Integer

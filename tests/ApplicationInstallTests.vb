@@ -17,7 +17,7 @@ Public Class ApplicationInstallTests
             Assert.That(File.ReadAllLines(l), Does.Contain("TargetPath=" & Root & "/Office/MSACCESS.EXE").And.Contain("Arguments=""" & Root & "/Programme\KPPATSQL\KPPAT.accde"""))
         Next
         For Each p In {"ExportPfad", "ImportPfad"}
-            Assert.That(Query(folder & "KPPAT.accde", "SELECT ParameterWert FROM _tabSystemparameter WHERE Parametername='" & p & "'"), [Is].EqualTo(Root & "/Export\"))
+            Assert.That(Parameter(folder, p), [Is].EqualTo(Root & "/Export\"))
         Next
         Assert.That(Directory.Exists(Root & "/Export"))
         Assert.That(Log(), Does.Contain("KPPAT-Registry-Objekte angelegt.").And.Contain("Sicherheitsabfrage für Access ausgeschaltet.").And.Contain("Installationsordner").And.Contain("Kopiere Datei Aktiv.bmp abgeschlossen.").And.Contain("Desktop-Verknüpfung wurde angelegt.").And.Contain("Startmenu-Verknüpfung wurde angelegt.").And.Contain("KPPAT-Frontendinstallation beendet"))
@@ -31,7 +31,7 @@ Public Class ApplicationInstallTests
     Public Sub EmptyExportPathLeavesTheParametersEmpty()
         Dim folder = InstallApplication("")
         For Each p In {"ExportPfad", "ImportPfad"}
-            Assert.That(Query(folder & "KPPAT.accde", "SELECT ParameterWert FROM _tabSystemparameter WHERE Parametername='" & p & "'"), [Is].EqualTo(""))
+            Assert.That(Parameter(folder, p), [Is].EqualTo(""))
         Next
         Assert.That(Log(), Does.Not.Contain("Exportordner"))
     End Sub
@@ -45,7 +45,7 @@ Public Class ApplicationInstallTests
             Assert.That(Log(), Does.Contain("Fehler beim Kopieren von Datei Logo.bmp"))
             Assert.That(gFehler, [Is].EqualTo(2))
             Assert.That(File.Exists(folder & "Aktiv.bmp"))
-            Assert.That(Query(folder & "KPPAT.accde", "SELECT ParameterWert FROM _tabSystemparameter WHERE Parametername='ExportPfad'"), [Is].EqualTo(Root & "/Export\"))
+            Assert.That(Parameter(folder, "ExportPfad"), [Is].EqualTo(Root & "/Export\"))
         Finally
             File.Move(logo & ".weg", logo)
         End Try

@@ -18,7 +18,7 @@ Public Class DatabaseInstallTests
         Dim trialEnd = CDate(fES(CStr(Query(data & "/KPPDB.mdf", "SELECT DBD FROM _tabVersion"))))
         Assert.That(trialEnd, [Is].EqualTo(Date.Now.AddDays(60)).Within(TimeSpan.FromMinutes(1)))
         Assert.That(Query(folder & "KPPAT.accde", "SELECT SQLDBName || ' ' || SQLServer || ' ' || Freigegeben FROM _tabVerbindungen"), [Is].EqualTo("KPPDB " & Server & " -1"))
-        Assert.That(Query(folder & "KPPAT.accde", "SELECT ParameterWert FROM _tabSystemparameter WHERE Parametername='SQLServer'"), [Is].EqualTo(Server))
+        Assert.That(Parameter(folder, "SQLServer"), [Is].EqualTo(Server))
         Assert.That(Forms.Setup.Deinstallieren.Enabled)
         Assert.That(Log(), Does.Contain("Testversion wurde aktiviert").And.Contain("KPPAT-Backendinstallation beendet."))
     End Sub

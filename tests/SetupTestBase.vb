@@ -100,13 +100,17 @@ Public MustInherit Class SetupTestBase
         End Get
     End Property
 
+    Protected Shared Function Parameter(folder As String, name As String) As Object
+        Return Query(folder & "KPPAT.accde", "SELECT ParameterWert FROM _tabSystemparameter WHERE Parametername='" & name & "'")
+    End Function
+
     Protected Shared Function Log() As String
         Using p = Process.Start(New ProcessStartInfo("cat", """" & gLogdatei.Replace("\", "/") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()
         End Using
     End Function
 
-    Protected Shared Sub WriteKey(key As String, Optional name As String = "Path", Optional value As String = "")
+    Protected Shared Sub WriteKey(key As String, name As String, value As String)
         Registry.LocalMachine.CreateSubKey(key).SetValue(name, value)
     End Sub
 

@@ -21,7 +21,9 @@ Public Class UninstallTests
     <Test>
     Public Sub UninstallRemovesEverythingTheInstallsMade()
         Dim u = InstallAndOpenUninstall("geheim")
-        Dim links = Registry.LocalMachine.OpenSubKey("SOFTWARE\LORDAVEX\KPPATSQL").GetValueNames().Where(Function(n) n.EndsWith("Link")).Select(Function(n) CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\LORDAVEX\KPPATSQL").GetValue(n)).Replace("\", "/")).ToList()
+        Dim key = Registry.LocalMachine.OpenSubKey("SOFTWARE\LORDAVEX\KPPATSQL")
+        Dim links = {"DesktopLink", "StartmenuLink"}.Select(Function(n) CStr(key.GetValue(n)).Replace("\", "/")).ToList()
+        Assert.That(links.All(Function(l) File.Exists(l)))
         u.Suche.PerformClick()
         Assert.That(u.MeineServer.Items.Cast(Of Object).Select(Function(i) i.ToString()), [Is].EqualTo({Server}))
         Assert.That(u.MeineServer.Text, [Is].EqualTo(Server))
@@ -29,7 +31,6 @@ Public Class UninstallTests
         u.UnInstallDB.PerformClick()
 
         Assert.That(Directory.Exists(_folder), [Is].False)
-        Assert.That(links.Count, [Is].EqualTo(2))
         Assert.That(links.Any(Function(l) File.Exists(l)), [Is].False)
         Assert.That(Directory.GetFiles(Root & "/SQLSERVER_STANDIN_ROOT/SQLEXPRESS/DATA"), [Is].Empty)
         Assert.That(Query(Master, "SELECT (SELECT count(*) FROM databases) || (SELECT count(*) FROM logins WHERE name = 'kppuser')"), [Is].EqualTo("00"))
