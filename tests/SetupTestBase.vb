@@ -67,7 +67,6 @@ Public MustInherit Class SetupTestBase
         Return Forms.Setup
     End Function
 
-    ''' <summary>The log as written so far: Mono lets no other stream of this process open it, cat can.</summary>
     ''' <summary>Installs the application through the KPPAT form as Setup opens it; returns its folder.</summary>
     Protected Function InstallApplication(export As String) As String
         WriteKey("SOFTWARE\Microsoft\Office\16.0\Access\InstallRoot", "Path", Root & "/Office/")
@@ -104,6 +103,7 @@ Public MustInherit Class SetupTestBase
         Return Query(folder & "KPPAT.accde", "SELECT ParameterWert FROM _tabSystemparameter WHERE Parametername='" & name & "'")
     End Function
 
+    ''' <summary>The log as written so far: Mono lets no other stream of this process open it, cat can.</summary>
     Protected Shared Function Log() As String
         Using p = Process.Start(New ProcessStartInfo("cat", """" & gLogdatei.Replace("\", "/") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()
