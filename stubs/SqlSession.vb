@@ -138,7 +138,7 @@ Public Class SqlSession
         m = Regex.Match(sql, "^\s*ALTER\s+DATABASE\s+" & Name & "\s+SET\s+(SINGLE_USER|MULTI_USER)\b", Opts)
         If m.Success Then
             Dim database = Unquote(m.Groups(1).Value)
-            If _instance.Scalar("SELECT name FROM databases WHERE name = @n", "@n", database) Is Nothing Then
+            If Not Exists(database) Then
                 Throw New SqlServerException(5011, "User does not have permission to alter database '" & database & "', the database does not exist, or the database is not in a state that allows access checks.")
             End If
             _instance.Run("UPDATE databases SET state = @s WHERE name = @n", "@n", database, "@s", m.Groups(2).Value.ToUpperInvariant())
