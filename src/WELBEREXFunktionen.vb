@@ -154,13 +154,13 @@ Module WELBEREXFunktionen
         'Legt den zu verwendenden Provider anhand der SQL-Serverversion fest
         Provider_Bestimmen = ""
 
-        If pVersion.Contains("11") Or pVersion.Contains("13") Or pVersion.Contains("14") Or pVersion = "Version unbekannt" Then
+        If Val(pVersion) >= 11 Or pVersion = "Version unbekannt" Then
             'SQL Server 2012 oder höher
             If Not (NativeClient11NichtInstalliert()) Then
                 Provider_Bestimmen = "SQLNCLI11"
                 gLogW.WriteLine("[" & DateTime.Now.ToString() & "] Provider " & Provider_Bestimmen & " wird zur Verbindungsherstellung benutzt.")
             End If
-        ElseIf pVersion.Contains("10") Then
+        ElseIf Val(pVersion) >= 10 Then
             'SQL Server 2008
             If Not (NativeClient10NichtInstalliert()) Then
                 Provider_Bestimmen = "SQLNCLI10"
@@ -358,7 +358,7 @@ Module WELBEREXFunktionen
 
                 'Verknüpfung der Anwendung zur SQL-Datenbank:
                 MeldungAnzeigenSQL("Verbindung anlegen...", 90)
-                Verbindung_anlegen(SQLAnbindung.MeineServer.SelectedItem.ToString)
+                Verbindung_anlegen(newdbname)
 
                 'Keytext eintragen
                 MeldungAnzeigenSQL("Lizenz eintragen...", 95)
@@ -455,6 +455,7 @@ Module WELBEREXFunktionen
                     gLogW.WriteLine("[" & DateTime.Now.ToString() & "] Datenbankmodus auf Single User umstellen fehlgeschlagen. Fehler: " & Err.Number & " " & Err.Description)
                     gFehler = gFehler + 1
                     Err.Clear()
+                    connection.Close()
                     UnInstall.Fortschritt.Value = 0
                     UnInstall.Fortschritt.Visible = False
                 Else
@@ -935,6 +936,7 @@ L0:
 L0:
         gLogW.WriteLine("[" & DateTime.Now.ToString() & "] Verbindung zum Server im Frontend konnte nicht angelegt werden. Fehler: " & Err.Number & " " & Err.Description)
         gFehler = gFehler + 1
+        If connection.State = 1 Then connection.Close()
     End Sub
     Public Function WELBEREXVorhanden(ByVal pServermitPort As String, ByVal pProvider As String) As Boolean
         'Prüfen, ob Datenbank auf Server vorhanden ist

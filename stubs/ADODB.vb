@@ -39,6 +39,13 @@ Namespace ADODB
             End If
         End Sub
 
+        ''' <summary>1 (adStateOpen) while open, else 0 (adStateClosed).</summary>
+        Public ReadOnly Property State As Integer
+            Get
+                Return If(_file Is Nothing AndAlso _session Is Nothing, 0, 1)
+            End Get
+        End Property
+
         Public Sub Close()
             If _file Is Nothing AndAlso _session Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
             If _file IsNot Nothing Then _file.Dispose()

@@ -1,10 +1,13 @@
 Public Class DatabaseInstallTests
     Inherits SetupTestBase
 
-    <Test>
-    Public Sub InstallCreatesTheDatabaseWithATrialLicence()
+    <TestCase("")>
+    <TestCase("1433")>
+    Public Sub InstallCreatesTheDatabaseWithATrialLicence(port As String)
         Dim folder = InstallApplication(Root & "/Export")
         Dim d = OpenDatabaseForm()
+        d.Portnummer.Text = port
+        Dim source = Server & If(port = "", "", "," & port)
         Dim data = Root & "/SQLSERVER_STANDIN_ROOT/SQLEXPRESS/DATA"
         Assert.That(d.MeineServer.Text, [Is].EqualTo(Server))
         Assert.That(d.ServerVersion.SelectedItem, [Is].EqualTo("SQL Server 2017"))
@@ -17,8 +20,8 @@ Public Class DatabaseInstallTests
         Assert.That(Query(data & "/KPPDB.mdf", "SELECT DBK IS NULL FROM _tabVersion"), [Is].EqualTo(1))
         Dim trialEnd = CDate(fES(CStr(Query(data & "/KPPDB.mdf", "SELECT DBD FROM _tabVersion"))))
         Assert.That(trialEnd, [Is].EqualTo(Date.Now.AddDays(60)).Within(TimeSpan.FromMinutes(1)))
-        Assert.That(Query(folder & "KPPAT.accde", "SELECT SQLDBName || ' ' || SQLServer || ' ' || Freigegeben FROM _tabVerbindungen"), [Is].EqualTo("KPPDB " & Server & " -1"))
-        Assert.That(Parameter(folder, "SQLServer"), [Is].EqualTo(Server))
+        Assert.That(Query(folder & "KPPAT.accde", "SELECT SQLDBName || ' ' || SQLServer || ' ' || Freigegeben FROM _tabVerbindungen"), [Is].EqualTo("KPPDB " & source & " -1"))
+        Assert.That(Parameter(folder, "SQLServer"), [Is].EqualTo(source))
         Assert.That(Forms.Setup.Deinstallieren.Enabled)
         Assert.That(Log(), Does.Contain("Testversion wurde aktiviert").And.Contain("KPPAT-Backendinstallation beendet."))
     End Sub

@@ -4,9 +4,12 @@ Public Class UninstallTests
     Private _folder As String
 
     ''' <summary>Both installs made through their forms, then UnInstall opened from Setup and filled.</summary>
-    Private Function InstallAndOpenUninstall(password As String) As UnInstall
+    Private Function InstallAndOpenUninstall(password As String, Optional version As String = "14.0.1000.169") As UnInstall
+        SqlServerInstance.Create("SQLEXPRESS", "saPasswort", version, "1433")
         _folder = InstallApplication(Root & "/Export")
-        OpenDatabaseForm().InstallDB.PerformClick()
+        Dim d = OpenDatabaseForm()
+        d.ServerVersion.SelectedItem = "SQL Server 2017"
+        d.InstallDB.PerformClick()
         Forms.Setup.Deinstallieren.PerformClick()
         Dim u = Forms.UnInstall
         u.DBName.Text = "KPPDB"
@@ -37,6 +40,14 @@ Public Class UninstallTests
         Assert.That(Registry.LocalMachine.OpenSubKey("SOFTWARE\LORDAVEX\KPPATSQL"), [Is].Null)
         Assert.That(Forms.Setup.Deinstallieren.Enabled, [Is].False)
         Assert.That(Messages.Last(), Does.Contain("vollständig durchgeführt"))
+    End Sub
+
+    <Test>
+    Public Sub SearchFindsAServerOf2019()
+        Dim u = InstallAndOpenUninstall("geheim", "15.0.2000.5")
+        u.Suche.PerformClick()
+        Assert.That(u.MeineServer.Items.Cast(Of Object).Select(Function(i) i.ToString()), [Is].EqualTo({Server}))
+        Assert.That(Log(), Does.Contain("Provider SQLNCLI11 wird zur Verbindungsherstellung benutzt."))
     End Sub
 
     <Test>
