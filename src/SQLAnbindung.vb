@@ -240,9 +240,9 @@ Public Class SQLAnbindung
     End Sub
 
     ''' <summary>
-    ''' Enables or disables the input fields by whether a server name is present, and fills both
-    ''' folder fields with the instance's default paths. Any folder the user picked earlier is
-    ''' overwritten each time this runs.
+    ''' Enables or disables the input fields by whether a server name is present (user and password
+    ''' only without integrated security), and fills both folder fields with the instance's default
+    ''' paths. Any folder the user picked earlier is overwritten each time this runs.
     ''' </summary>
     Sub Felder_oeffnen()
 
@@ -252,8 +252,8 @@ Public Class SQLAnbindung
         ' Ansonsten sperren wir sie erstmal alle
         If MeineServer.Text.ToString <> "" Then
             InstallDB.Enabled = True
-            txtUserID.Enabled = True
-            txtPwd.Enabled = True
+            txtUserID.Enabled = Not chkIntSec.Checked
+            txtPwd.Enabled = Not chkIntSec.Checked
             chkIntSec.Enabled = True
             InstallDB.Enabled = True
 

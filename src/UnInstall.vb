@@ -99,7 +99,7 @@ Public Class UnInstall
 
     Private Sub MeineServer_Leave(sender As Object, e As EventArgs) Handles MeineServer.Leave
         Felder_oeffnen()
-        SQLVersion_vorschlagen(Setup.LocalServerVersions, Setup.LocalServers, ServerVersion)
+        SQLVersion_vorschlagen(LocalServerVersions, MeineServer, ServerVersion)
     End Sub
 
     ''' <summary>
@@ -109,8 +109,8 @@ Public Class UnInstall
         Dim server As String
 
         If MeineServer.Text <> "" Then
-            txtUserID.Enabled = True
-            txtPwd.Enabled = True
+            txtUserID.Enabled = Not chkIntSec.Checked
+            txtPwd.Enabled = Not chkIntSec.Checked
             chkIntSec.Enabled = True
             server = FindInstance(MeineServer.Text)
             UnInstallDB.Enabled = True
@@ -148,6 +148,7 @@ Public Class UnInstall
         gSQLPasswort = DBPasswort.Text
 
         MeineServer.Items.Clear()
+        LocalServerVersions.Items.Clear()
         FindSQLserversmitWELBEREX()
         ' Only a single hit is selected automatically. With zero or several hits the credentials
         ' and uninstall button stay disabled until a server is chosen.
@@ -155,11 +156,11 @@ Public Class UnInstall
             MeineServer.SelectedItem = MeineServer.Items(0)
             ' LocalServerVersions must then hold at least one item, else Items(0) throws.
             LocalServerVersions.SelectedItem = LocalServerVersions.Items(0)
-            txtUserID.Enabled = True
-            txtPwd.Enabled = True
+            txtUserID.Enabled = Not chkIntSec.Checked
+            txtPwd.Enabled = Not chkIntSec.Checked
             chkIntSec.Enabled = True
             UnInstallDB.Enabled = True
-            SQLVersion_vorschlagen(Setup.LocalServerVersions, Setup.LocalServers, ServerVersion)
+            SQLVersion_vorschlagen(LocalServerVersions, MeineServer, ServerVersion)
         Else
             txtUserID.Enabled = False
             txtPwd.Enabled = False
