@@ -3,9 +3,9 @@ Public Class UninstallTests
 
     Private _folder As String
 
-    ''' <summary>Both installs made through their forms, then UnInstall opened from Setup and filled.</summary>
-    Private Function InstallAndOpenUninstall(password As String, Optional version As String = "14.0.1000.169") As UnInstall
-        SqlServerInstance.Create("SQLEXPRESS", "saPasswort", version, "1433")
+    ''' <summary>Both installs made through their forms (on an instance of another version, if given), then UnInstall opened from Setup and filled.</summary>
+    Private Function InstallAndOpenUninstall(password As String, Optional version As String = Nothing) As UnInstall
+        If version IsNot Nothing Then SqlServerInstance.Create("SQLEXPRESS", "saPasswort", version, "1433")
         _folder = InstallApplication(Root & "/Export")
         Dim d = OpenDatabaseForm()
         d.ServerVersion.SelectedItem = "SQL Server 2017"
