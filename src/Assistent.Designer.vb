@@ -91,7 +91,7 @@ Partial Class Assistent
         Me.picbox.TabIndex = 6
         Me.picbox.TabStop = False
         '
-        'KPPAT
+        'Assistent
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -103,7 +103,7 @@ Partial Class Assistent
         Me.Controls.Add(Me.btn_quit)
         Me.Controls.Add(Me.btn_install)
         Me.Controls.Add(Me.txt_status)
-        Me.Name = "KPPAT"
+        Me.Name = "Assistent"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         CType(Me.picbox, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

@@ -130,7 +130,7 @@ Partial Class Optionen
         Me.btn_back.Text = "Zurück"
         Me.btn_back.UseVisualStyleBackColor = False
         '
-        'Setup
+        'Optionen
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -144,7 +144,7 @@ Partial Class Optionen
         Me.Controls.Add(Me.rb_level2)
         Me.Controls.Add(Me.rb_level1)
         Me.Controls.Add(Me.rb_normal)
-        Me.Name = "Setup"
+        Me.Name = "Optionen"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.gb_install.ResumeLayout(False)
         Me.gb_install.PerformLayout()

@@ -22,7 +22,7 @@ Public Class Optionen
         End If
     End Sub
 
-    Private Sub btn_quit_Click(sender As Object, e As EventArgs) Handles btn_exit.Click
+    Private Sub btn_exit_Click(sender As Object, e As EventArgs) Handles btn_exit.Click
         Me.Close()
     End Sub
 
