@@ -22,7 +22,6 @@ Public Class KPPAT
         Dim RegistryObject As Object
         Dim sSourcePath As String
         Dim sLogoPath As String
-        Dim sVorlagenPath As String
         Dim sDatenbankPfad As String
         Dim objAccess As New ADODB.Connection
         ' On Error Resume Next lets every later step run even after a failure. Only the registry
@@ -36,9 +35,8 @@ Public Class KPPAT
         Fortschritt.Visible = True
         gLogW.WriteLine(vbNewLine & "[" & DateTime.Now.ToString() & "] KPPAT-Frontendinstallation...")
         ' Source files are read from the KPPAT791 subfolder next to the setup executable.
-        sSourcePath = New FileInfo(Application.ExecutablePath).DirectoryName & "\KPPAT791\"
+        sSourcePath = New FileInfo(Application.ExecutablePath).DirectoryName & gInstallationsOrdner
         sLogoPath = sSourcePath & "Logos" & "\"
-        sVorlagenPath = sSourcePath & "Vorlagen" & "\"
         strMachineName = "."
         sKeyName = "InstallLocation"
         sDestinationPath = Installationspfad.Text
@@ -46,10 +44,10 @@ Public Class KPPAT
         ' "C:\Program Files" becomes "C:\Program Files\KPPATSQL\" and the database "C:\Program
         ' Files\KPPATSQL\KPPAT.accde". An empty box gives "\KPPATSQL\".
         If Microsoft.VisualBasic.Right(sDestinationPath, 1) <> "\" Then sDestinationPath = sDestinationPath & "\"
-        sDestinationPath = sDestinationPath & "KPPATSQL" & "\"
+        sDestinationPath = sDestinationPath & gProgrammordner
         sDatenbankPfad = sDestinationPath & "KPPAT.accde"
 
-        sExportpfad = Exportpfad.Text.ToString
+        sExportpfad = Exportpfad.Text
         ' An empty export path stays empty, so no export folder is created and the empty value is
         ' written to both parameters.
         If sExportpfad <> "" Then
@@ -68,10 +66,9 @@ Public Class KPPAT
                strMachineName & _
                "\root\default:StdRegProv")
         MeldungAnzeigenKPPAT("Installationskey anlegen...", 20)
-        ' &H80000002 is the HKEY_LOCAL_MACHINE hive constant of StdRegProv.
-        RegistryObject.CreateKey(&H80000002, "SOFTWARE\LORDAVEX\KPPATSQL")
+        RegistryObject.CreateKey(HKEY_LOCAL_MACHINE, gKeyPathAT)
         ' Values
-        RegistryObject.SetStringValue(&H80000002, "SOFTWARE\LORDAVEX\KPPATSQL", _
+        RegistryObject.SetStringValue(HKEY_LOCAL_MACHINE, gKeyPathAT, _
              sKeyName, sDestinationPath)
         ' Err keeps the last error raised since the reset, so this one check covers GetObject,
         ' CreateKey and SetStringValue together.
