@@ -169,9 +169,9 @@ Module WELBEREXFunktionen
         End If
     End Function
     Public Sub LogDatei_Bereitstellen()
-        Dim HeuteEst As String
-        HeuteEst = System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & "_" & DateTime.Now.Hour.ToString & DateTime.Now.Minute.ToString & DateTime.Now.Second.ToString
-        gLogdatei = Environment.GetEnvironmentVariable("Tmp") & "\KPPATInstallLog_" & HeuteEst & ".txt"
+        Dim Zeitstempel As String
+        Zeitstempel = System.DateTime.Today.Day & System.DateTime.Today.Month & System.DateTime.Today.Year & "_" & DateTime.Now.Hour.ToString & DateTime.Now.Minute.ToString & DateTime.Now.Second.ToString
+        gLogdatei = Environment.GetEnvironmentVariable("Tmp") & "\KPPATInstallLog_" & Zeitstempel & ".txt"
 
         gLogFS = New FileStream(gLogdatei, FileMode.OpenOrCreate, FileAccess.Write)
         gLogW = New StreamWriter(gLogFS)
@@ -222,10 +222,9 @@ Module WELBEREXFunktionen
         On Error Resume Next
 
         Dim connection As New ADODB.Connection
-        Dim connectionstring, strSQL, newusername, pWwdSQL, dbName, newdbname, pBAKpfad, MUsterdbpfad As String
+        Dim connectionstring, ServerMitPort, pBAKpfad As String
         Dim Datenpfad, dbLogFilePfad As String
 
-        On Error Resume Next
         gSQLUser = SQLAnbindung.DBBenutzer.Text
         gSQLDBNAme = SQLAnbindung.DBName.Text
         gSQLPasswort = SQLAnbindung.DBPasswort.Text
@@ -241,9 +240,9 @@ Module WELBEREXFunktionen
 
 
         If pPort <> "" Then
-            newdbname = pServer & "," & pPort
+            ServerMitPort = pServer & "," & pPort
         Else
-            newdbname = pServer
+            ServerMitPort = pServer
         End If
 
         gUpdatepfad = New IO.FileInfo(Application.ExecutablePath).DirectoryName & gInstallationsOrdner
@@ -258,9 +257,9 @@ Module WELBEREXFunktionen
         gLogW.WriteLine("[" & DateTime.Now.ToString() & "] Verbindung zum Server herstellen...")
 
         If SQLAnbindung.chkIntSec.Checked Then
-            connectionstring = "Provider=" & gProvider & ";Integrated Security=SSPI;Data Source=" & newdbname
+            connectionstring = "Provider=" & gProvider & ";Integrated Security=SSPI;Data Source=" & ServerMitPort
         Else
-            connectionstring = "Provider=" & gProvider & ";Password=" & pPW & ";User ID=" & pUserID & ";Data Source=" & newdbname
+            connectionstring = "Provider=" & gProvider & ";Password=" & pPW & ";User ID=" & pUserID & ";Data Source=" & ServerMitPort
         End If
 
         'Login erzeugen für KPPAT, wenn nicht schon vorhanden
@@ -358,7 +357,7 @@ Module WELBEREXFunktionen
 
                 'Verknüpfung der Anwendung zur SQL-Datenbank:
                 MeldungAnzeigenSQL("Verbindung anlegen...", 90)
-                Verbindung_anlegen(newdbname)
+                Verbindung_anlegen(ServerMitPort)
 
                 'Keytext eintragen
                 MeldungAnzeigenSQL("Lizenz eintragen...", 95)
@@ -585,9 +584,9 @@ Module WELBEREXFunktionen
 
     End Sub
     Public Function GetOS() As String
-        Dim newdir As String = "C:\WINDOWS\SysWOW64"
+        Dim SysWOW64Pfad As String = "C:\WINDOWS\SysWOW64"
 
-        If Directory.Exists(newdir) Then
+        If Directory.Exists(SysWOW64Pfad) Then
             GetOS = "Wow6432Node\"
         Else
             GetOS = ""
@@ -675,12 +674,12 @@ Module WELBEREXFunktionen
         Dim i As Integer
         i = 0
         Dim pProvider As String
-        For Each objStep As Object In Setup.LocalServers.Items
+        For Each objServer As Object In Setup.LocalServers.Items
             pProvider = Provider_Bestimmen(Setup.LocalServerVersions.Items(i).ToString)
             If pProvider <> "" Then
 
-                If WELBEREXVorhanden(objStep.ToString, pProvider) Then
-                    UnInstall.MeineServer.Items.Add(objStep.ToString)
+                If WELBEREXVorhanden(objServer.ToString, pProvider) Then
+                    UnInstall.MeineServer.Items.Add(objServer.ToString)
                     UnInstall.LocalServerVersions.Items.Add(Setup.LocalServerVersions.Items(i).ToString)
                 End If
             End If
@@ -693,14 +692,11 @@ Module WELBEREXFunktionen
     Public Function Server_Vorhanden() As String
         'Prüft, ob SQL-Server vorhanden sind
 
-        Dim MySQLServers As SqlDataSourceEnumerator
+        Dim SQLServerSuche As SqlDataSourceEnumerator
         Dim dSources As DataTable
         Dim dref As DataRow
         Dim LokalerServer, cpName As String
-        Dim cpHost As String
-        Dim cpInstance As String
 
-        MySQLServers = SqlDataSourceEnumerator.Instance
         gAlleServer = ""
         Setup.LocalServerVersions.Items.Clear()
         Setup.LocalServers.Items.Clear()
@@ -710,8 +706,8 @@ Module WELBEREXFunktionen
         cpName = My.Computer.Name.ToString()
         SQLAnbindung.Text = "Suche SQL-Server, bitte warten..."
         Application.DoEvents()
-        MySQLServers = SqlDataSourceEnumerator.Instance
-        dSources = MySQLServers.GetDataSources
+        SQLServerSuche = SqlDataSourceEnumerator.Instance
+        dSources = SQLServerSuche.GetDataSources
         ' SQLServers haben den cpName als Anfang des Instanznamens. 
         For Each dref In dSources.Rows
             If cpName = dref(0).ToString Then
@@ -725,7 +721,7 @@ Module WELBEREXFunktionen
                 Setup.LocalServerVersions.Items.Add(dref(3).ToString)
             End If
         Next
-        MySQLServers = Nothing
+        SQLServerSuche = Nothing
         SQLAnbindung.Text = "Verfügbare SQL-Server"
         Server_Vorhanden = gAlleServer
         If Server_Vorhanden <> "" Then
@@ -812,9 +808,9 @@ Module WELBEREXFunktionen
         On Error GoTo L0
         gLogW.WriteLine("[" & DateTime.Now.ToString() & "] " & pWas & "-Verknüpfung anlegen...")
 
-        Dim regpathAT, ws, WohinOrdner As Object
+        Dim RegistryObject, ws, Link As Object
         Dim pWohin As String
-        regpathAT = GetObject("winmgmts:{impersonationLevel=impersonate}!\\.\root\default:StdRegProv")
+        RegistryObject = GetObject("winmgmts:{impersonationLevel=impersonate}!\\.\root\default:StdRegProv")
         ws = CreateObject("WScript.Shell")
         If pWas = "Desktop" Then
             pWohin = ws.SpecialFolders("AllUsersDesktop").ToString
@@ -822,14 +818,14 @@ Module WELBEREXFunktionen
             pWohin = ws.SpecialFolders("AllUsersStartmenu").ToString
         End If
 
-        WohinOrdner = ws.CreateShortcut(pWohin & "\WELBEREX Auswahltool SQL.lnk")
-        WohinOrdner.TargetPath = gAccessPfad
-        WohinOrdner.arguments = Chr(34) & pDateipfad & "KPPAT.accde" & Chr(34)
-        WohinOrdner.WindowStyle = 3
-        WohinOrdner.IconLocation = pDateipfad & "KPPAT.ico"
-        WohinOrdner.Description = gLinkName
-        WohinOrdner.Save()
-        regpathAT.SetStringValue(HKEY_LOCAL_MACHINE, gKeyPathAT, pWas & "Link", pWohin & "\WELBEREX Auswahltool SQL.lnk")
+        Link = ws.CreateShortcut(pWohin & "\WELBEREX Auswahltool SQL.lnk")
+        Link.TargetPath = gAccessPfad
+        Link.arguments = Chr(34) & pDateipfad & "KPPAT.accde" & Chr(34)
+        Link.WindowStyle = 3
+        Link.IconLocation = pDateipfad & "KPPAT.ico"
+        Link.Description = gLinkName
+        Link.Save()
+        RegistryObject.SetStringValue(HKEY_LOCAL_MACHINE, gKeyPathAT, pWas & "Link", pWohin & "\WELBEREX Auswahltool SQL.lnk")
 
         gLogW.WriteLine("[" & DateTime.Now.ToString() & "] " & pWas & "-Verknüpfung wurde angelegt.")
         Exit Sub
@@ -896,7 +892,7 @@ L0:
     Public Sub Verbindung_anlegen(ByVal pServer As String)
         'Verknüpfung zur SQL-Server-Datenbank in der Frontend-Datenbank anlegen
 
-        Dim dbPfad, ws, ODBCWert, OLEDBWert, DBNAme, SQLDBName, pWwdSQL As String
+        Dim dbPfad, Frontendpfad, ODBCWert, OLEDBWert, SQLPW As String
         Dim regpath As RegistryKey
         Dim connection As New ADODB.Connection
 
@@ -912,18 +908,15 @@ L0:
         If dbPfad <> "" Then
 
             If Microsoft.VisualBasic.Right(dbPfad, 1) <> "\" Then dbPfad = dbPfad & "\"
-            ws = dbPfad & "KPPAT.accde"
+            Frontendpfad = dbPfad & "KPPAT.accde"
 
 
             OLEDBWert = "Provider=" & gProvider & ";Persist Security Info=True;User ID=" & gSQLUser & ";Initial Catalog=" & gSQLDBNAme & ";Data Source=" & pServer
-            OLEDBWert = OLEDBWert
             ODBCWert = "ODBC;DRIVER={" & gProviderODBC & "};SERVER=" & pServer & ";DATABASE=" & gSQLDBNAme & ";UID=" & gSQLUser & ";REGIONAL=NO"
-            ODBCWert = ODBCWert
-            pWwdSQL = fVS(gSQLPasswort)
-            DBNAme = pServer
+            SQLPW = fVS(gSQLPasswort)
             'Anlegen der Verbindung zum Server in KPPAT:
-            connection.Open("provider=Microsoft.ACE.OLEDB.12.0;data source=" & ws)
-            connection.Execute("Insert Into _tabVerbindungen (DBNAme, VerbindungOLEDB, VerbindungODBC, SQLDBName, SQLServer, Freigegeben, SQLPW) VALUES ('" & Replace(DBNAme, "'", "''") & "','" & Replace(OLEDBWert, "'", "''") & "','" & Replace(ODBCWert, "'", "''") & "','" & Replace(gSQLDBNAme, "'", "''") & "', '" & Replace(pServer, "'", "''") & "',-1, '" & Replace(pWwdSQL, "'", "''") & "')")
+            connection.Open("provider=Microsoft.ACE.OLEDB.12.0;data source=" & Frontendpfad)
+            connection.Execute("Insert Into _tabVerbindungen (DBNAme, VerbindungOLEDB, VerbindungODBC, SQLDBName, SQLServer, Freigegeben, SQLPW) VALUES ('" & Replace(pServer, "'", "''") & "','" & Replace(OLEDBWert, "'", "''") & "','" & Replace(ODBCWert, "'", "''") & "','" & Replace(gSQLDBNAme, "'", "''") & "', '" & Replace(pServer, "'", "''") & "',-1, '" & Replace(SQLPW, "'", "''") & "')")
 
             connection.Execute("Update _tabSystemparameter SET ParameterWert = '" & Replace(pServer, "'", "''") & "' WHERE Parametername='SQLServer';")
 
