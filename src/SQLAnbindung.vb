@@ -255,7 +255,6 @@ Public Class SQLAnbindung
             txtUserID.Enabled = Not chkIntSec.Checked
             txtPwd.Enabled = Not chkIntSec.Checked
             chkIntSec.Enabled = True
-            InstallDB.Enabled = True
 
             ' Ist der Servername abgefragt wurden befüllen wir die Pfade
             ' mit den Standardpfaden der Instanz.
@@ -267,9 +266,7 @@ Public Class SQLAnbindung
             txtUserID.Enabled = False
             txtPwd.Enabled = False
             chkIntSec.Enabled = False
-            InstallDB.Enabled = False
 
-            MyInstance = ""
             Datenpfad.Text = ""
             LogFilePfad.Text = ""
         End If

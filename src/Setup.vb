@@ -1,6 +1,5 @@
 Public Class Setup
     Dim strSetupPfad As String
-    Dim strSetup As String
 
     Private Sub KPPAT_Installation_Click(sender As Object, e As EventArgs) Handles KPPAT_Installation.Click
         KPPAT.Show()

@@ -106,19 +106,15 @@ Public Class UnInstall
     ''' An empty server name disables credentials, integrated security and the uninstall button.
     ''' </summary>
     Sub Felder_oeffnen()
-        Dim server As String
-
         If MeineServer.Text <> "" Then
             txtUserID.Enabled = Not chkIntSec.Checked
             txtPwd.Enabled = Not chkIntSec.Checked
             chkIntSec.Enabled = True
-            server = FindInstance(MeineServer.Text)
             UnInstallDB.Enabled = True
         Else
             txtUserID.Enabled = False
             txtPwd.Enabled = False
             chkIntSec.Enabled = False
-            server = ""
             UnInstallDB.Enabled = False
         End If
     End Sub
@@ -188,18 +184,6 @@ Public Class UnInstall
             Eingabe_ok = True
         End If
     End Function
-
-    Private Sub chkIntSec_CheckedChanged_1(sender As Object, e As EventArgs) Handles chkIntSec.CheckedChanged
-
-
-        If chkIntSec.Checked = True Then
-            txtPwd.Enabled = False
-            txtUserID.Enabled = False
-        Else
-            txtPwd.Enabled = True
-            txtUserID.Enabled = True
-        End If
-    End Sub
 
 
  
