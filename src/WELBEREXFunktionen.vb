@@ -65,7 +65,7 @@ Module WELBEREXFunktionen
             GetMSAccessInformation = "Fehler: Keine passende MS Access Version gefunden"
             gFehler = gFehler + 1
         End If
-        gLogW.WriteLine("[" & DateTime.Now.ToString() & "] " & GetMSAccessInformation & "" & " Installationspfad: " & gAccessPfad)
+        gLogW.WriteLine("[" & DateTime.Now.ToString() & "] " & GetMSAccessInformation & " Installationspfad: " & gAccessPfad)
     End Function
     Public Function NativeClient10NichtInstalliert() As Boolean
         'Prüft, ob Native Client für SQL Server 2008 installiert ist
@@ -776,8 +776,6 @@ Module WELBEREXFunktionen
         Setup.Show()
         Application.DoEvents()
         Setup.Enabled = False
-        Dim pfad As String
-        pfad = New IO.FileInfo(Application.ExecutablePath).DirectoryName & "\"
         If Server_Vorhanden() <> "" Then
             Setup.OfficePfad.Text = "Es gibt erreichbare SQL Server auf Ihrem Computer: " & vbCrLf & gAlleServer & vbCrLf & vbCrLf & _
                 "Wenn Sie KPPAT auf einem dieser Server installieren wollen," & vbCrLf & _
